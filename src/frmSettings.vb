@@ -186,6 +186,8 @@ Public Class frmSettings
             For Each tabel As String In tabellen
                 ComboBoxTable.Items.Add(tabel)
             Next
+            ' The hidden list cannot be picked from: select the settings' table again.
+            Table = My.Settings.Table
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Information, My.Application.Info.CompanyName)
         End Try
