@@ -76,18 +76,20 @@ Public Class frmMain
                     If If(Table, "") <> "" Then
 
                         dbcon = New OleDbConnection(Provider)
-                        dbcon.Open()
+                        Using dbcon
+                            dbcon.Open()
 
-                        cmd = New OleDbCommand
-                        cmd.Connection = dbcon
-                        cmd.CommandTimeout = 60
-                        cmd.CommandType = CommandType.Text
-                        cmd.CommandText = "SELECT CounterValue FROM TblCounters WHERE CounterName = ?"
-                        cmd.Parameters.AddWithValue("@CounterName", If(CounterName, ""))
-                        dadapter = New OleDbDataAdapter(cmd)
-                        dadapter.Fill(ds)
+                            cmd = New OleDbCommand
+                            cmd.Connection = dbcon
+                            cmd.CommandTimeout = 60
+                            cmd.CommandType = CommandType.Text
+                            cmd.CommandText = "SELECT CounterValue FROM TblCounters WHERE CounterName = ?"
+                            cmd.Parameters.AddWithValue("@CounterName", If(CounterName, ""))
+                            dadapter = New OleDbDataAdapter(cmd)
+                            dadapter.Fill(ds)
 
-                        dbcon.Close()
+                            dbcon.Close()
+                        End Using
 
                         If Not ds.Tables.Count = 0 Then
                             If ds.Tables(0).Rows.Count > 0 Then
@@ -121,9 +123,11 @@ Public Class frmMain
         Dim CounterName As String = My.Settings.CounterName
         Dim atrans As OleDbTransaction = Nothing
         Dim atrans_open As Boolean
+        Dim atrans_committed As Boolean
 
         ' Each failed attempt rolls back, waits 50 ms and tries again. Only the last failure is
-        ' shown to the user.
+        ' shown to the user, or at once a failed refresh after the commit, which is not stepped
+        ' again.
         For IRow As Double = 1 To ccMaxRetry
             Try
                 Dim Provider As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & Database & ";"
@@ -180,6 +184,7 @@ Public Class frmMain
 
                     atrans.Commit()
                     atrans_open = False
+                    atrans_committed = True
 
                 End Using
 
@@ -192,7 +197,7 @@ Public Class frmMain
                     End If
                 Catch exRoll As Exception
                 End Try
-                If IRow = Me.ccMaxRetry Then
+                If IRow = Me.ccMaxRetry Or atrans_committed Then
                     MsgBox(ex.Message, MsgBoxStyle.Information, My.Application.Info.CompanyName)
                 Else
                     Thread.Sleep(50) : Continue For
@@ -213,6 +218,7 @@ Public Class frmMain
         Dim CounterName As String = My.Settings.CounterName
         Dim atrans As OleDbTransaction = Nothing
         Dim atrans_open As Boolean
+        Dim atrans_committed As Boolean
 
         For IRow As Double = 1 To ccMaxRetry
             Try
@@ -261,6 +267,7 @@ Public Class frmMain
 
                     atrans.Commit()
                     atrans_open = False
+                    atrans_committed = True
 
                 End Using
 
@@ -273,7 +280,7 @@ Public Class frmMain
                     End If
                 Catch exRoll As Exception
                 End Try
-                If IRow = Me.ccMaxRetry Then
+                If IRow = Me.ccMaxRetry Or atrans_committed Then
                     MsgBox(ex.Message, MsgBoxStyle.Information, My.Application.Info.CompanyName)
                 Else
                     Thread.Sleep(50) : Continue For

@@ -66,27 +66,29 @@ Public Class frmSettings
             Dim connection As System.Data.OleDb.OleDbConnection = Nothing
 
             connection = New System.Data.OleDb.OleDbConnection(ConnectionString)
-            connection.Open()
-            ' The four empty restrictions (catalog, schema, table name, table type) mean no
-            ' filter. Any other table_type, such as the system tables, is left out of the list.
-            schemaTable = connection.GetOleDbSchemaTable(System.Data.OleDb.OleDbSchemaGuid.Tables, New Object(3) {})
-            For Each row As DataRow In schemaTable.Rows
-                If row("table_type").ToString().ToUpper = "TABLE" _
-                    Or row("table_type").ToString().ToUpper = "PASS-THROUGH" _
-                    Or row("table_type").ToString().ToUpper = "VIEW" _
-                    Or row("table_type").ToString().ToUpper = "LINK" Then
-                    datas.Add(row("Table_Name").ToString)
-                End If
-            Next
-            ' One empty restriction returns all procedures. The type check below selects which
-            ' ones are listed.
-            schemaTable = connection.GetOleDbSchemaTable(System.Data.OleDb.OleDbSchemaGuid.Procedures, New Object(0) {})
-            For Each row As DataRow In schemaTable.Rows
-                If row("Procedure_type") = 2 Then  ' Geen functies
-                    datas.Add(row("Procedure_Name").ToString)
-                End If
-            Next
-            connection.Close()
+            Using connection
+                connection.Open()
+                ' The four empty restrictions (catalog, schema, table name, table type) mean no
+                ' filter. Any other table_type, such as the system tables, is left out of the list.
+                schemaTable = connection.GetOleDbSchemaTable(System.Data.OleDb.OleDbSchemaGuid.Tables, New Object(3) {})
+                For Each row As DataRow In schemaTable.Rows
+                    If row("table_type").ToString().ToUpper = "TABLE" _
+                        Or row("table_type").ToString().ToUpper = "PASS-THROUGH" _
+                        Or row("table_type").ToString().ToUpper = "VIEW" _
+                        Or row("table_type").ToString().ToUpper = "LINK" Then
+                        datas.Add(row("Table_Name").ToString)
+                    End If
+                Next
+                ' One empty restriction returns all procedures. The type check below selects which
+                ' ones are listed.
+                schemaTable = connection.GetOleDbSchemaTable(System.Data.OleDb.OleDbSchemaGuid.Procedures, New Object(0) {})
+                For Each row As DataRow In schemaTable.Rows
+                    If row("Procedure_type") = 2 Then  ' Geen functies
+                        datas.Add(row("Procedure_Name").ToString)
+                    End If
+                Next
+                connection.Close()
+            End Using
 
             Return datas
         Catch ex As Exception
@@ -140,21 +142,23 @@ Public Class frmSettings
             If If(connString, "") <> "" Then
                 If If(sql, "") <> "" Then
                     connection = New System.Data.OleDb.OleDbConnection(connString)
-                    connection.Open()
-                    Dim cmd As New System.Data.OleDb.OleDbCommand
-                    cmd.Connection = connection
-                    ' Timeout in seconds.
-                    cmd.CommandTimeout = 60
-                    If TableDirect = False Then
-                        cmd.CommandType = CommandType.Text
-                    Else
-                        cmd.CommandType = CommandType.TableDirect
-                    End If
-                    cmd.CommandText = sql
+                    Using connection
+                        connection.Open()
+                        Dim cmd As New System.Data.OleDb.OleDbCommand
+                        cmd.Connection = connection
+                        ' Timeout in seconds.
+                        cmd.CommandTimeout = 60
+                        If TableDirect = False Then
+                            cmd.CommandType = CommandType.Text
+                        Else
+                            cmd.CommandType = CommandType.TableDirect
+                        End If
+                        cmd.CommandText = sql
 
-                    Dim adapter As New System.Data.OleDb.OleDbDataAdapter(cmd)
-                    adapter.Fill(resultSet)
-                    connection.Close()
+                        Dim adapter As New System.Data.OleDb.OleDbDataAdapter(cmd)
+                        adapter.Fill(resultSet)
+                        connection.Close()
+                    End Using
 
                     If resultSet.Tables.Count > 0 Then
                         Return resultSet.Tables(0)
@@ -181,6 +185,8 @@ Public Class frmSettings
             ' when loading fails.
             ComboBoxTable.Items.Clear()
             ComboBoxColumn.Items.Clear()
+            ' A path that is not yet a file, such as one still being typed, lists no tables.
+            If Not System.IO.File.Exists(TextBoxDatabase.Text) Then Exit Sub
 
             Dim tabellen As List(Of String) = DataObjects()
             For Each tabel As String In tabellen

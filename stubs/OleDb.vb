@@ -15,6 +15,9 @@ Namespace Global.System.Data.OleDb
         Implements IDisposable
 
         Friend ReadOnly Inner As SqliteConnection
+        ' Mono.Data.Sqlite keeps the file open while a command made on it is not disposed, where
+        ' OLE DB's Close releases it: Close disposes the commands first.
+        Friend ReadOnly Commands As New List(Of SqliteCommand)
 
         Public Sub New(connectionString As String)
             Dim given As New Common.DbConnectionStringBuilder With {.ConnectionString = connectionString}
@@ -29,10 +32,15 @@ Namespace Global.System.Data.OleDb
         End Sub
 
         Public Sub Close()
+            For Each command As SqliteCommand In Commands
+                command.Dispose()
+            Next
+            Commands.Clear()
             Inner.Close()
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
+            Close()
             Inner.Dispose()
         End Sub
 
@@ -83,12 +91,15 @@ Namespace Global.System.Data.OleDb
     Public Class OleDbCommand
 
         Friend ReadOnly Inner As New SqliteCommand
+        Friend Owner As OleDbConnection
         Private _commandText As String = ""
         Private _commandType As CommandType = CommandType.Text
 
         Public WriteOnly Property Connection As OleDbConnection
             Set(value As OleDbConnection)
                 Inner.Connection = value.Inner
+                Owner = value
+                value.Commands.Add(Inner)
             End Set
         End Property
 
@@ -153,6 +164,9 @@ Namespace Global.System.Data.OleDb
 
         Public Sub New(selectCommand As OleDbCommand)
             Inner = New SqliteDataAdapter(selectCommand.Inner)
+            ' The command builder's INSERT, UPDATE and DELETE commands are released with the
+            ' connection too.
+            AddHandler Inner.RowUpdated, Sub(sender, e) selectCommand.Owner.Commands.Add(CType(e.Command, SqliteCommand))
         End Sub
 
         Public Function Fill(dataSet As DataSet) As Integer

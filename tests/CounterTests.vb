@@ -54,6 +54,11 @@ Public Class CounterTests
         End While
     End Sub
 
+    ''' <summary>How many of this process's file handles are open on path.</summary>
+    Private Shared Function OpenHandles(path As String) As Integer
+        Return IO.Directory.GetFiles("/proc/self/fd").Count(Function(fd) Mono.Unix.UnixPath.TryReadLink(fd) = path)
+    End Function
+
     <Fact>
     Public Sub TheTimerShowsTheStoredValueAndAMissingDatabaseIsNotCreated()
         Dim database As String = TestDatabase.Create()
@@ -70,6 +75,14 @@ Public Class CounterTests
             Assert.Equal("?", frm.LabelCounter.Text)
         End Using
         Assert.False(IO.File.Exists(missing))
+
+        ' A database without the counters table: each failed read closes its connection again.
+        Dim other As String = database & ".other"
+        Query(other, "CREATE TABLE Other (Name TEXT)")
+        Using frm As frmMain = OpenMain(other, 1, 99)
+            Pump(1.5, Function() False)
+            Assert.Equal(0, OpenHandles(other))
+        End Using
     End Sub
 
 End Class

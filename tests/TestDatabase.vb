@@ -14,12 +14,11 @@ Module TestDatabase
 
     Function Query(path As String, sql As String, ParamArray values As Object()) As DataTable
         Dim result As New DataTable
-        Using connection As New SqliteConnection("Data Source=" & path)
-            Dim adapter As New SqliteDataAdapter(sql, connection)
+        Using connection As New SqliteConnection("Data Source=" & path), command As New SqliteCommand(sql, connection)
             For Each value As Object In values
-                adapter.SelectCommand.Parameters.AddWithValue(Nothing, value)
+                command.Parameters.AddWithValue(Nothing, value)
             Next
-            adapter.Fill(result)
+            Call New SqliteDataAdapter(command).Fill(result)
         End Using
         Return result
     End Function
