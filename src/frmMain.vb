@@ -70,12 +70,12 @@ Public Class frmMain
                 Dim dadapter As OleDbDataAdapter
 
                 Dim dbcon As OleDbConnection = Nothing
-                Dim Provider As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & Database & ";"
+                Dim ConnectionString As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & Database & ";"
 
-                If If(Provider, "") <> "" Then
+                If If(ConnectionString, "") <> "" Then
                     If If(Table, "") <> "" Then
 
-                        dbcon = New OleDbConnection(Provider)
+                        dbcon = New OleDbConnection(ConnectionString)
                         Using dbcon
                             dbcon.Open()
 
@@ -130,9 +130,9 @@ Public Class frmMain
         ' again.
         For IRow As Double = 1 To ccMaxRetry
             Try
-                Dim Provider As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & Database & ";"
+                Dim ConnectionString As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & Database & ";"
 
-                Using dbcon As OleDbConnection = New OleDbConnection(Provider)
+                Using dbcon As OleDbConnection = New OleDbConnection(ConnectionString)
                     dbcon.Open()
 
                     ' The counter update and the history insert share this transaction, so neither
@@ -223,9 +223,9 @@ Public Class frmMain
         For IRow As Double = 1 To ccMaxRetry
             Try
 
-                Dim Provider As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & Database & ";"
+                Dim ConnectionString As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & Database & ";"
 
-                Using dbcon As OleDbConnection = New OleDbConnection(Provider)
+                Using dbcon As OleDbConnection = New OleDbConnection(ConnectionString)
                     dbcon.Open()
 
                     atrans = dbcon.BeginTransaction
