@@ -63,7 +63,7 @@ Public Class frmMain
 
         ' Retries the read up to ccMaxRetry times with a 50 ms pause. After the last failure only
         ' the message is rethrown to the caller.
-        For IRow As Double = 1 To Me.ccMaxRetry
+        For Attempt As Double = 1 To Me.ccMaxRetry
             Try
                 Dim ds As New DataSet
                 Dim cmd As OleDbCommand
@@ -105,7 +105,7 @@ Public Class frmMain
                     End If
                 End If
             Catch ex As Exception
-                If IRow = Me.ccMaxRetry Then Throw New Exception(ex.Message)
+                If Attempt = Me.ccMaxRetry Then Throw New Exception(ex.Message)
                 Thread.Sleep(50) : Continue For
             End Try
             Exit For
@@ -128,7 +128,7 @@ Public Class frmMain
         ' Each failed attempt rolls back, waits 50 ms and tries again. Only the last failure is
         ' shown to the user, or at once a failed refresh after the commit, which is not stepped
         ' again.
-        For IRow As Double = 1 To ccMaxRetry
+        For Attempt As Double = 1 To ccMaxRetry
             Try
                 Dim ConnectionString As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & Database & ";"
 
@@ -197,7 +197,7 @@ Public Class frmMain
                     End If
                 Catch exRoll As Exception
                 End Try
-                If IRow = Me.ccMaxRetry Or atrans_committed Then
+                If Attempt = Me.ccMaxRetry Or atrans_committed Then
                     MsgBox(ex.Message, MsgBoxStyle.Information, My.Application.Info.CompanyName)
                 Else
                     Thread.Sleep(50) : Continue For
@@ -220,7 +220,7 @@ Public Class frmMain
         Dim atrans_open As Boolean
         Dim atrans_committed As Boolean
 
-        For IRow As Double = 1 To ccMaxRetry
+        For Attempt As Double = 1 To ccMaxRetry
             Try
 
                 Dim ConnectionString As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & Database & ";"
@@ -280,7 +280,7 @@ Public Class frmMain
                     End If
                 Catch exRoll As Exception
                 End Try
-                If IRow = Me.ccMaxRetry Or atrans_committed Then
+                If Attempt = Me.ccMaxRetry Or atrans_committed Then
                     MsgBox(ex.Message, MsgBoxStyle.Information, My.Application.Info.CompanyName)
                 Else
                     Thread.Sleep(50) : Continue For
