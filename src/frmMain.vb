@@ -324,7 +324,7 @@ Public Class frmMain
         dadapter.Fill(ds)
 
 
-        Dim StandardRow As DataRow
+        Dim HistoryRow As DataRow
         ' The history cap is the counter's maximum value, passed in as text. Trimming happens only
         ' when the row count is above the cap.
         If ds.Tables(0).Rows.Count > CDbl(MaxValue) Then
@@ -338,11 +338,11 @@ Public Class frmMain
             Next
         End If
 
-        StandardRow = ds.Tables(0).NewRow
-        StandardRow.Item("CounterName") = CounterName
-        StandardRow.Item("CounterValue") = CounterValue
-        StandardRow.Item("Timestamp") = Now
-        ds.Tables(0).Rows.Add(StandardRow)
+        HistoryRow = ds.Tables(0).NewRow
+        HistoryRow.Item("CounterName") = CounterName
+        HistoryRow.Item("CounterValue") = CounterValue
+        HistoryRow.Item("Timestamp") = Now
+        ds.Tables(0).Rows.Add(HistoryRow)
 
         dadapter.Update(ds.Tables(0))
 
